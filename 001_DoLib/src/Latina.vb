@@ -153,7 +153,7 @@ Public Class Latina
     Public Function GetStr() As String
         GetStr = ""
         Dim MyList As List(Of String) = OrderRemove(InputStr)
-        For Each str In MyList
+        For Each str As String In MyList
             GetStr = GetStr & vbCrLf & str
         Next
     End Function
@@ -163,7 +163,7 @@ Public Class Latina
         re = ""
         Dim MyList As List(Of String) = OrderRemove(sn)
 
-        For Each str In MyList.Distinct
+        For Each str As String In MyList.Distinct
 
             re = replaceRoman(str)
             ' Clearing _AppIsRun stops the loop before the next word is handled.
