@@ -38,6 +38,23 @@ Public Class DoLibTests
         Assert.Contains("长>chang.net|未被注册|||", Results)
         Assert.Contains("长>zhang.com|未被注册|||", Results)
         Assert.Contains("#RunOver#>#RunOver#", Results)
+        ' Every lookup closes what it opened on the pinyin table.
+        Assert.Empty(IO.Directory.GetFiles("/proc/self/fd").Where(Function(f) New Mono.Unix.UnixSymbolicLinkInfo(f).ContentsPath.EndsWith("CnLib.Dll")))
+        ' A character with no pinyin stays as it is, like one that the table lacks.
+        Dim Table As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Application.StartupPath & "/CnLib.Dll")
+        Table.Open()
+        Dim Sql As New Mono.Data.Sqlite.SqliteCommand("insert into CnStr values ('乂', null)", Table)
+        Sql.ExecuteNonQuery()
+        Try
+            Lt = New DoLib.Latina("长乂", ".com")
+            Lt._AppIsRun = True
+            Lt._RulePause = False
+            Assert.Contains("长乂>chang乂.com|未被注册|||", Settled(Lt))
+        Finally
+            Sql.CommandText = "delete from CnStr where CnChar = '乂'"
+            Sql.ExecuteNonQuery()
+            Table.Close()
+        End Try
     End Sub
 
     <Fact>

@@ -97,17 +97,19 @@ Public Class Latina
                 Dim cmd As New OleDbCommand(sqlstr, Conn)
                 cmd.Parameters.AddWithValue("@CnChar", nC)
                 Dim dr As OleDbDataReader = cmd.ExecuteReader
-                If dr.Read() Then
+                If dr.Read() AndAlso Not IsDBNull(dr.Item(0)) Then
                     SourceStr = chongzuPY(SourceStr, dr.Item(0))
                     TempStr = TempStr + nC
                 Else
                     SourceStr = chongzuPY(SourceStr, "|" + nC)
                 End If
-                dr = Nothing
+                dr.Close()
             Catch ex As Exception
-
+                ' A failed lookup keeps the character, as one without pinyin is kept.
+                SourceStr = chongzuPY(SourceStr, "|" + nC)
             End Try
         Next
+        Conn.Close()
         ' ReplaceC drops duplicates but puts "|" before its empty first piece, which yields "||".
         ' The loop below collapses such runs.
         RepTxt = ReplaceC(SourceStr)
@@ -215,8 +217,8 @@ Public Class Latina
         Dim ExD As New InDomain(s, d)
         Dim Dth As New Threading.ThreadStart(AddressOf ExD.Run)
         Dim Dt As New Threading.Thread(Dth)
-        Dt.Start()
         AddHandler ExD.MyEvent, AddressOf MyDomain_MyEvent
+        Dt.Start()
     End Sub
     Private Sub MyDomain_MyEvent(ByVal s As String, ByVal d As String)
         RaiseEvent Settle(s, d)
@@ -351,8 +353,8 @@ Class InDomain
         Dim SDomain As New SingleDomain(NowDomain)
         Dim Dth As New Threading.ThreadStart(AddressOf SDomain.TsoDomain)
         Dim Dt As New Threading.Thread(Dth)
-        Dt.Start()
         AddHandler SDomain.MyEvent, AddressOf MyDomain_MyEvent
+        Dt.Start()
     End Sub
 
     Private Sub MyDomain_MyEvent(ByVal re As String)

@@ -6,6 +6,7 @@ Imports Mono.Data.Sqlite
 Namespace Global.System.Data.OleDb
     Public Class OleDbConnection
         Friend Sqlite As SqliteConnection
+        Friend Commands As New List(Of SqliteCommand)
         Public Sub New(ByVal ConnStr As String)
             Dim Source As String = ""
             For Each Part As String In Split(ConnStr, ";")
@@ -16,6 +17,15 @@ Namespace Global.System.Data.OleDb
         Public Sub Open()
             Sqlite.Open()
         End Sub
+        ''' <summary>
+        ''' Like OleDb's, this ends the commands made on the connection too, so that the file is let go.
+        ''' </summary>
+        Public Sub Close()
+            For Each Command As SqliteCommand In Commands
+                Command.Dispose()
+            Next
+            Sqlite.Close()
+        End Sub
     End Class
 
     Public Class OleDbCommand
@@ -23,6 +33,7 @@ Namespace Global.System.Data.OleDb
         Public ReadOnly Property Parameters As OleDbParameterCollection
         Public Sub New(ByVal Sql As String, ByVal Conn As OleDbConnection)
             Command = New SqliteCommand(Sql, Conn.Sqlite)
+            Conn.Commands.Add(Command)
             Parameters = New OleDbParameterCollection(Command)
         End Sub
         Public Function ExecuteReader() As OleDbDataReader
@@ -51,6 +62,9 @@ Namespace Global.System.Data.OleDb
         Public Function Read() As Boolean
             Return Reader.Read()
         End Function
+        Public Sub Close()
+            Reader.Close()
+        End Sub
         Default Public ReadOnly Property Item(ByVal i As Integer) As Object
             Get
                 Return Reader(i)
