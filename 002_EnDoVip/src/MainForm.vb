@@ -9,7 +9,7 @@ Public Class MainForm
     Dim MyThread As Thread
     Dim NowOpenUrl As String = ""
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Keeps a maximized window inside the working area, leaving the taskbar visible.
         Me.MaximizedBounds = Screen.PrimaryScreen.WorkingArea
         Dim fmset As New MoluForm.FormSet(Me, True, Me.Text, True)
@@ -204,7 +204,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub NewBtn4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
+    Private Sub NewBtn4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
         Me.ListViewNF2.SaveToCsv("未注册域名")
     End Sub
 
