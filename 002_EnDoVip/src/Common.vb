@@ -11,7 +11,7 @@ Module Common
     ''' A length label, 一位单词 … 十位单词, as its number of letters, "1" … "10". Any other text,
     ''' such as the placeholder 字符长度, is given back unchanged.
     ''' </summary>
-    Public Function ReplaceK(ByVal str As String) As String
+    Public Function WordLength(ByVal str As String) As String
         Dim Nums() As String = Split("一,两,三,四,五,六,七,八,九,十", ",")
         For i As Integer = 0 To UBound(Nums)
             If str = Nums(i) & "位单词" Then Return CStr(i + 1)

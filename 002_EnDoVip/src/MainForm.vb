@@ -56,26 +56,26 @@ Public Class MainForm
                 ListViewNF1.Items.Clear()
                 ListViewNF2.Items.Clear()
                 AppIsRun = True
-                Dim CDom As String = ReplaceK(Me.ComBox4._MyLabelT)
-                Dim DDom As String = ReplaceK(Me.ComBox1._MyLabelT)
+                Dim LengthA As String = WordLength(Me.ComBox4._MyLabelT)
+                Dim LengthB As String = WordLength(Me.ComBox1._MyLabelT)
                 ' The placeholder label means nothing was chosen. AppIsRun is cleared again so the
                 ' next click can start.
-                If CDom = "字符长度" Or DDom = "字符长度" Then
+                If LengthA = "字符长度" Or LengthB = "字符长度" Then
                     MsgBox("请选择字符长度")
                     AppIsRun = False
                     Exit Sub
                 End If
-                Dim Zhhf As String = Me.ComBox2._MyLabelT
+                Dim Pattern As String = Me.ComBox2._MyLabelT
 
-                If Zhhf = "组合方式" Then
+                If Pattern = "组合方式" Then
                     MsgBox("请选择组合方式")
                     AppIsRun = False
                     Exit Sub
                 End If
                 Dim DomType As String = Me.MyComo1._selDo
-                Dim mr As New ByGroup(CDom, DDom, Zhhf, DomType)
+                Dim mr As New ByGroup(LengthA, LengthB, Pattern, DomType)
                 AddHandler mr.MyEvent, AddressOf MyRule_MyEvent
-                Dim newThread As New Thread(New ThreadStart(AddressOf mr.Gabb))
+                Dim newThread As New Thread(New ThreadStart(AddressOf mr.Run))
                 newThread.Start()
                 Me.NewBtn1._bIco = My.Resources.playback_pause_icon_32
                 Me.NewBtn1._MyLabelT = "暂停"
@@ -111,7 +111,8 @@ Public Class MainForm
     Private Sub MyRule_MyEvent(ByVal re As String)
         Try
             Dim MyDH As New DelegateHandler(AddressOf FillList)
-            ' Gabb runs on its own thread, so its events are marshalled to the UI thread here.
+            ' ByGroup.Run runs on its own thread, so its events are marshalled to the UI thread
+            ' here.
             ' Invoke waits, so the worker stays blocked until FillList has added the row.
             Me.Invoke(MyDH, re)
         Catch ex As Exception
