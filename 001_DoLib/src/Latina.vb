@@ -83,10 +83,8 @@ Public Class Latina
     Private Function RepTxt(ByVal str)
         Conn = New OleDbConnection(ConnStr)
         Conn.Open()
-        Dim SourceStr, CnStr, TempStr As String
+        Dim SourceStr As String
         SourceStr = ""
-        CnStr = ""
-        TempStr = ""
         For i As Integer = 1 To 100
             If Len(str) < i Then Exit For
             Dim nC As String
@@ -99,7 +97,6 @@ Public Class Latina
                 Dim dr As OleDbDataReader = cmd.ExecuteReader
                 If dr.Read() AndAlso Not IsDBNull(dr.Item(0)) Then
                     SourceStr = chongzuPY(SourceStr, dr.Item(0))
-                    TempStr = TempStr + nC
                 Else
                     SourceStr = chongzuPY(SourceStr, "|" + nC)
                 End If
@@ -261,10 +258,8 @@ Public Class Latina
                 MyList.Add(word)
             End If
         Next
-        SmyStr = ""
         ' Keeps the first-seen order and removes repeats.
         For Each word As String In MyList.Distinct
-            SmyStr = SmyStr & vbCrLf & word
             MyList2.Add(word)
         Next
 
@@ -330,7 +325,6 @@ Public Class Latina
             ' Apostrophes are removed so that contractions join into one word.
             SReplaceStr = Regex.Replace(SReplaceStr, "[']", "")
         Catch ex As Exception
-            ex = Nothing
         End Try
         Return SReplaceStr
     End Function

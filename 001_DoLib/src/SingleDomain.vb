@@ -25,7 +25,6 @@ Public Class SingleDomain
                 Reply = New IO.StreamReader(Stream, Text.Encoding.UTF8).ReadToEnd()
             End Using
         Catch ex As Exception
-            ex = Nothing
         End Try
         If Reply = "" Then
             RaiseEvent MyEvent(NowDomain & "|查询失败|||")

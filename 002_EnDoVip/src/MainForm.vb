@@ -144,11 +144,11 @@ Public Class MainForm
             Dr = DL(3)
             Dsl = DL(4)
             '替换空格
-            Dn = Replace(Replace(Replace(Dn, " ", ""), Chr(13), ""), Chr(10), "")
+            Dn = Replace(Replace(Replace(Dn, " ", ""), vbCr, ""), vbLf, "")
             ' Only this exact result text goes to the registered list. Any other result, including
             ' unexpected text, is listed as unregistered.
             If Dre = "已被注册" Then
-                ListI = (ListI + 1)
+                ListI += 1
                 ReDim Rl(0 To 5)
                 Rl(0) = ListI
                 Rl(1) = Dn
@@ -158,7 +158,7 @@ Public Class MainForm
                 Rl(5) = Dsl
                 Me.ListViewNF1.WiList = Rl
             Else
-                NoRegNum = (NoRegNum + 1)
+                NoRegNum += 1
                 ReDim Rni(0 To 3)
                 Rni(0) = NoRegNum
                 Rni(1) = Dn
@@ -167,7 +167,6 @@ Public Class MainForm
                 Me.ListViewNF2.WiList = Rni
             End If
         Catch ex As Exception
-            ex = Nothing
         End Try
     End Sub
     Private Sub ListViewNF2_ItemSelect(ByVal id As Integer, ByVal str As String) Handles ListViewNF2.ItemSelect
