@@ -111,8 +111,7 @@ Public Class MainForm
     Private Sub MyRule_MyEvent(ByVal re As String)
         Try
             Dim MyDH As New DelegateHandler(AddressOf FillList)
-            ' ByGroup.Run runs on its own thread, so its events are marshalled to the UI thread
-            ' here.
+            ' ByGroup.Run raises these on its own thread; they are marshalled to the UI thread here.
             ' Invoke waits, so the worker stays blocked until FillList has added the row.
             Me.Invoke(MyDH, re)
         Catch ex As Exception
